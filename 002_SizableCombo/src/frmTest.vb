@@ -149,7 +149,7 @@ Public Class frmTest
     End Sub
 
     Private Sub frmTest_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim strText As String = "- New ComboBox"
+        Dim strText As String = " - New ComboBox"
         Dim idx1 As Integer
 
         ' Codes 65 to 70 give six entries, from "A - New ComboBox" to "F - New ComboBox".

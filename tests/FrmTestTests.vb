@@ -73,9 +73,7 @@ Public Class FrmTestTests
                                    If box IsNot form Then caption = box.Text : box.Close() : Exit For
                                Next
                            End Sub
-        ' Sent through the message loop, as a user's click is.
-        form.BeginInvoke(New MethodInvoker(AddressOf form.btnLoad.PerformClick))
-        Application.DoEvents()
+        form.btnLoad.PerformClick()
         t.Dispose()
         Assert.Equal("Unable to retrieve data.", caption)
         Assert.True(form.IsDisposed)

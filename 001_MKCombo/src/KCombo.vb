@@ -141,12 +141,18 @@ Public Class KCombo
         Dim cmbDA As OleDbDataReader = cmbCmd.ExecuteReader()
 
         ' Rows from the query replace all existing items, and each item is the value of column
-        ' cmbField.
-        Me.ComboCtrl.Items.Clear()
+        ' cmbField. The reader, command and connection are closed even when a row fails.
+        Try
+            Me.ComboCtrl.Items.Clear()
 
-        While cmbDA.Read()
-            Me.ComboCtrl.Items.Add(cmbDA.Item(cmbField))
-        End While
+            While cmbDA.Read()
+                Me.ComboCtrl.Items.Add(cmbDA.Item(cmbField))
+            End While
+        Finally
+            cmbDA.Close()
+            cmbCmd.Dispose()
+            cmbCnn.Close()
+        End Try
 
 
         ' The list is sorted, so index 0 is the first value in sort order. Selecting it raises

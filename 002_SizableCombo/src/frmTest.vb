@@ -199,7 +199,8 @@ Public Class frmTest
     Private Sub btnLoad_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLoad.Click
         ' InitGrid reads ds.Tables("Customers"), so LoadData must run first.
         LoadData()
-        InitGrid()
+        ' A failed load has told the user and closed the form.
+        If Not Me.IsDisposed Then InitGrid()
     End Sub
 
     Private Sub btnItemsCount_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnItemsCount.Click

@@ -39,6 +39,10 @@ Public Class OleDbCommand
     Public Function ExecuteReader() As OleDbDataReader
         Return New OleDbDataReader(Sqlite.ExecuteReader())
     End Function
+
+    Public Sub Dispose()
+        Sqlite.Dispose()
+    End Sub
 End Class
 
 Public Class OleDbDataReader
@@ -51,6 +55,10 @@ Public Class OleDbDataReader
     Public Function Read() As Boolean
         Return Sqlite.Read()
     End Function
+
+    Public Sub Close()
+        Sqlite.Close()
+    End Sub
 
     Default Public ReadOnly Property Item(ByVal name As String) As Object
         Get

@@ -107,7 +107,7 @@ Public Class KCombo
         Get
             Return Me.ComboCtrl.Items.Count
         End Get
-        Set(ByVal txt As Integer)
+        Set(ByVal Value As Integer)
         End Set
     End Property
 
@@ -138,18 +138,18 @@ Public Class KCombo
 
         Dim cmbCmd As New OleDbCommand(cmbSql, cmbCnn)
 
-        Dim cmbDA As OleDbDataReader = cmbCmd.ExecuteReader()
+        Dim cmbReader As OleDbDataReader = cmbCmd.ExecuteReader()
 
         ' Rows from the query replace all existing items, and each item is the value of column
         ' cmbField. The reader, command and connection are closed even when a row fails.
         Try
             Me.ComboCtrl.Items.Clear()
 
-            While cmbDA.Read()
-                Me.ComboCtrl.Items.Add(cmbDA.Item(cmbField))
+            While cmbReader.Read()
+                Me.ComboCtrl.Items.Add(cmbReader.Item(cmbField))
             End While
         Finally
-            cmbDA.Close()
+            cmbReader.Close()
             cmbCmd.Dispose()
             cmbCnn.Close()
         End Try

@@ -171,16 +171,14 @@ Public Class KCombo
     ''' </summary>
     Private Sub ComboCtrl_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboCtrl.SelectedIndexChanged
         Me.ComboText.Text = Me.ComboCtrl.Text
-        Dim cmbEvent As System.EventArgs = New System.EventArgs
-        RaiseEvent cmbSelectedChanged(Me, cmbEvent)
+        RaiseEvent cmbSelectedChanged(Me, New System.EventArgs)
     End Sub
 
     Private Sub ComboText_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ComboText.KeyDown
 
-        Dim keyValue As Integer = System.Convert.ToInt32(e.KeyCode)
         Dim oldTxt As String = Me.ComboText.Text
 
-        Select Case (keyValue)
+        Select Case e.KeyCode
             Case System.Windows.Forms.Keys.Enter
                 Me.ComboText.Text = Me.ComboCtrl.Text
                 Me.ComboCtrl.DroppedDown = False
@@ -202,10 +200,9 @@ Public Class KCombo
 
     Private Sub ComboCtrl_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ComboCtrl.KeyDown
 
-        Dim keyValue As Integer = System.Convert.ToInt32(e.KeyCode)
         Dim oldTxt As String = Me.ComboText.Text
 
-        Select Case (keyValue)
+        Select Case e.KeyCode
             Case System.Windows.Forms.Keys.Enter
                 Me.ComboText.Text = Me.ComboCtrl.Text
                 Me.ComboCtrl.DroppedDown = False

@@ -60,9 +60,7 @@ Public Class frmTest
             ' item text.
             cboControl.cmbBindData(strSQL, cn, "CityName")
         Catch Exc As Exception
-            Dim msgErr As String
-            msgErr = Exc.Message.ToString()
-            MessageBox.Show(msgErr, "Unable to retrieve data.", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(Exc.Message, "Unable to retrieve data.", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Me.Close()
         End Try
     End Sub
